@@ -19,7 +19,7 @@ Public Class Converter
             Dim types() As Type
             Try
                 types = Assembly.LoadFrom(dll).GetExportedTypes()
-            Catch ex As Exception
+            Catch
                 ' Not a .NET assembly, or one that can't be inspected: it holds no plug-in.
                 Continue For
             End Try
