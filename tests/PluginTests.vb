@@ -11,12 +11,12 @@ Public Class PluginTests
 
     Private Shared ReadOnly Raw() As Byte = {1, 2, 3, 4, 5}
 
-    Friend Shared Function PluginFormat(ByVal name As String) As SaveFormat
+    Private Shared Function PluginFormat(ByVal name As String) As SaveFormat
         Return New ARDS.Formats().SaveFormats.Find(Function(f) f.FriendlyName = name)
     End Function
 
     ''' <summary>An ASCII field of a header, without its zero padding.</summary>
-    Friend Shared Function Field(ByVal data() As Byte, ByVal offset As Integer, ByVal length As Integer) As String
+    Private Shared Function Field(ByVal data() As Byte, ByVal offset As Integer, ByVal length As Integer) As String
         Return Encoding.ASCII.GetString(data, offset, length).TrimEnd(Chr(0))
     End Function
 
