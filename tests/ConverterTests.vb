@@ -31,6 +31,8 @@ Public Class ConverterTests
         Dim sizes() As String = SizeManager.SizeArray()
         Assert.That(sizes.Select(AddressOf SizeManager.Size), [Is].EqualTo({0, 512, 8192, 65536, 131072, 262144, 524288, 1048576, 8388608}))
         Assert.That(sizes.Select(Function(s) SizeManager.GetStringFromInteger(SizeManager.Size(s))), [Is].EqualTo(sizes))
+        ' A format may list a size of its own, such as 32 KB, and Form1 reads it back from its text.
+        Assert.That(SizeManager.Size(SizeManager.GetStringFromInteger(32768)), [Is].EqualTo(32768))
     End Sub
 
 End Class

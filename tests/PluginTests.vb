@@ -81,7 +81,11 @@ Public Class PluginTests
             format.IsOnline = False
             format.Filename = Path.Combine(folder, "game.sav")
             timer.Start()
-            Dim header() As Byte = format.ToType(Raw)
+            Dim header() As Byte
+            ' Another program holding the ROM open for reading must not stop the dialog reading it.
+            Using other As New FileStream(Path.Combine(folder, "game.nds"), FileMode.Open, FileAccess.Read, FileShare.Read)
+                header = format.ToType(Raw)
+            End Using
             Assert.That(shownTitle, [Is].EqualTo("Remembered Title"))
             Assert.That(Field(header, 4, 23), [Is].EqualTo("Remembered Title"))
             Assert.That(File.ReadAllText(Path.Combine(gamedb, "ABCD.txt")), [Is].EqualTo("Remembered Title"))

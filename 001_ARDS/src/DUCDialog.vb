@@ -59,7 +59,7 @@ Public Class DUCDialog
 
     Public Shared Function GetGameCode(ByVal Filename As String) As String
         Dim RetS As String
-        Dim FS As New FileStream(Filename, FileMode.Open)
+        Dim FS As New FileStream(Filename, FileMode.Open, FileAccess.Read)
         Dim BR As New BinaryReader(FS)
         ' The four-byte game code sits at offset 12 of the ROM header.
         BR.BaseStream.Position = &HC

@@ -32,7 +32,7 @@ Public Class Form1
 
             Dim newData() As Byte
             Dim size As Integer
-            size = SizeManager.Size(SizeManager.SizeArray()(cbSize.SelectedIndex))
+            size = SizeManager.Size(CStr(cbSize.SelectedItem))
             newData = Converter.Convert(System.IO.File.ReadAllBytes(txtInput.Text), source, target, size)
 
             ' False overwrites an existing file rather than appending to it.

@@ -10,9 +10,11 @@ Public Class SizeManager
         Return Array.ConvertAll(Sizes, AddressOf GetStringFromInteger)
     End Function
 
-    ''' <summary>The byte count of an entry of SizeArray.</summary>
+    ''' <summary>The byte count of a text from GetStringFromInteger, such as an entry of SizeArray.</summary>
     Public Shared Function Size(ByVal Text As String) As Integer
-        Return Sizes(Array.IndexOf(SizeArray(), Text))
+        If Text = GetStringFromInteger(0) Then Return 0
+        Dim Parts() As String = Text.Split(" "c)
+        Return CInt(Parts(0)) * CInt(1024 ^ Array.IndexOf({"B", "KB", "MB"}, Parts(1)))
     End Function
 
     Public Shared Function GetStringFromInteger(ByVal Bytes As Integer) As String
