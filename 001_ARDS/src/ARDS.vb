@@ -33,13 +33,13 @@ Friend Class ARDSME : Implements SaveFormat
                 ' Missing fields stay empty and fall back to the defaults below.
                 Dim ExtendedDataParts() As String = ExtendedData.Split("ÿ"c)
                 If ExtendedDataParts.Length > 0 Then
-                    GameName = ExtendedDataParts(0).Replace("_y", "ÿ").Replace("__", "_")
+                    GameName = ExtendedDataParts(0).Replace("__", vbNullChar).Replace("_y", "ÿ").Replace(vbNullChar, "_")
                 End If
                 If ExtendedDataParts.Length > 1 Then
-                    SaveName = ExtendedDataParts(1).Replace("_y", "ÿ").Replace("__", "_")
+                    SaveName = ExtendedDataParts(1).Replace("__", vbNullChar).Replace("_y", "ÿ").Replace(vbNullChar, "_")
                 End If
                 If ExtendedDataParts.Length > 2 Then
-                    SaveDescription = ExtendedDataParts(2).Replace("_y", "ÿ").Replace("__", "_")
+                    SaveDescription = ExtendedDataParts(2).Replace("__", vbNullChar).Replace("_y", "ÿ").Replace(vbNullChar, "_")
                 End If
             End If
         End If

@@ -78,7 +78,7 @@ Public Class DUCDialog
         Dim finfo As New System.IO.FileInfo(_filename)
         ' Look for the ROM beside the save with the save extension swapped, e.g. "game.1.sav"
         ' becomes "game.nds". Failing that, ".nds" is appended to the full name.
-        dbname = finfo.Directory.FullName + "/" + finfo.Name.Replace("." + SaveExtension(finfo.Name), "") + ".nds"
+        dbname = finfo.Directory.FullName + "/" + System.Text.RegularExpressions.Regex.Replace(finfo.Name, System.Text.RegularExpressions.Regex.Escape("." + SaveExtension(finfo.Name)) + "$", "") + ".nds"
         If Not System.IO.File.Exists(dbname) Then
             dbname = finfo.Directory.FullName + "/" + finfo.Name + ".nds"
         End If
@@ -94,9 +94,9 @@ Public Class DUCDialog
             End If
         End If
 
-        titlefilename = System.Environment.CurrentDirectory + "/gamedb/" + gamename + ".txt"
-        ' Only a four-character code loads a remembered title and replaces "####".
+        ' Only a four-character code loads and stores a remembered title and replaces "####".
         If gamename <> "" AndAlso gamename.Length = 4 Then
+            titlefilename = System.Environment.CurrentDirectory + "/gamedb/" + gamename + ".txt"
             If File.Exists(titlefilename) Then
                 txtGameName.Text = System.IO.File.ReadAllText(titlefilename)
             End If
