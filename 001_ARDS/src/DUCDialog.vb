@@ -70,37 +70,37 @@ Public Class DUCDialog
 
 
     Private Sub DUCDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim gamename As String = ""
+        Dim gamecode As String = ""
 
         ' Internal game database will be a bit of a pain right now...
-        Dim dbname As String
+        Dim romfilename As String
 
         Dim finfo As New System.IO.FileInfo(_filename)
         ' Look for the ROM beside the save with the save extension swapped, e.g. "game.1.sav"
         ' becomes "game.nds". Failing that, ".nds" is appended to the full name.
-        dbname = finfo.Directory.FullName + "/" + System.Text.RegularExpressions.Regex.Replace(finfo.Name, System.Text.RegularExpressions.Regex.Escape("." + SaveExtension(finfo.Name)) + "$", "") + ".nds"
-        If Not System.IO.File.Exists(dbname) Then
-            dbname = finfo.Directory.FullName + "/" + finfo.Name + ".nds"
+        romfilename = finfo.Directory.FullName + "/" + System.Text.RegularExpressions.Regex.Replace(finfo.Name, System.Text.RegularExpressions.Regex.Escape("." + SaveExtension(finfo.Name)) + "$", "") + ".nds"
+        If Not System.IO.File.Exists(romfilename) Then
+            romfilename = finfo.Directory.FullName + "/" + finfo.Name + ".nds"
         End If
 
-        If System.IO.File.Exists(dbname) Then
-            gamename = GetGameCode(dbname)
+        If System.IO.File.Exists(romfilename) Then
+            gamecode = GetGameCode(romfilename)
         End If
 
-        If gamename = "" Then
+        If gamecode = "" Then
             _filename = (finfo.Directory.FullName + "/" + finfo.Name + ".nds")
-            If System.IO.File.Exists(dbname) Then
-                gamename = GetGameCode(dbname)
+            If System.IO.File.Exists(romfilename) Then
+                gamecode = GetGameCode(romfilename)
             End If
         End If
 
         ' Only a four-character code loads and stores a remembered title and replaces "####".
-        If gamename <> "" AndAlso gamename.Length = 4 Then
-            titlefilename = System.Environment.CurrentDirectory + "/gamedb/" + gamename + ".txt"
+        If gamecode <> "" AndAlso gamecode.Length = 4 Then
+            titlefilename = System.Environment.CurrentDirectory + "/gamedb/" + gamecode + ".txt"
             If File.Exists(titlefilename) Then
                 txtGameName.Text = System.IO.File.ReadAllText(titlefilename)
             End If
-            _gamecode = gamename
+            _gamecode = gamecode
         End If
     End Sub
 
