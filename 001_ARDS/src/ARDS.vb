@@ -65,7 +65,7 @@ Friend Class ARDSME : Implements SaveFormat
         If SaveDescription.Length > 70 Then SaveDescription = SaveDescription.Substring(0, 70)
 
         ' BinaryWriter writes an Integer as four bytes, so this is four zero bytes.
-        writer.Write(CInt(0))
+        writer.Write(0)
 
         textFiller = 23 - GameName.Length
         writer.Write(AsciiEncoder.GetBytes(GameName.ToCharArray))
@@ -73,7 +73,7 @@ Friend Class ARDSME : Implements SaveFormat
             writer.Write(CByte(0)) 'null padding
         Next
         writer.Write(CByte(161)) 'Field separator
-        writer.Write(CInt(0)) 'Null padding
+        writer.Write(0) 'Null padding
 
         textFiller = 31 - SaveName.Length
         writer.Write(AsciiEncoder.GetBytes(SaveName.ToCharArray)) 'Save name

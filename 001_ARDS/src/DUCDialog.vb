@@ -110,8 +110,7 @@ Public Class DUCDialog
     ''' "1.sav", "a.b.sav" gives "sav", and no dot gives "".
     ''' </summary>
     Private Function SaveExtension(ByVal Filename As String) As String
-        Dim fileimg As String = Filename
-        Dim Parts() As String = fileimg.Split(New Char() {"."c})
+        Dim Parts() As String = Filename.Split(New Char() {"."c})
         If Parts.Length = 2 Then
             Return Parts(1)
         ElseIf Parts.Length < 2 Then
